@@ -447,7 +447,9 @@ Public Class Main
         If selectedPort IsNot Nothing Then
             Me.Cursor = Cursors.WaitCursor
 
+            mySP.ClosePort()
             mySP.PortName = selectedPort.Text
+            mySP.OpenPort()
 
             _controllaPortaApertaCorrente()
 
@@ -464,8 +466,7 @@ Public Class Main
             If _updateTurnstileState() Then
                 _updateInterfaceFromTurnstileState()
             End If
-            _enableInterface(True)
-            tsDropBtnPort.Enabled = True
+            _updateConnectedStatus()
         Else
             '---- Tornello o non connesso, oppure installato con matematica ----
             'Siccome non è ancora instaurata una comunicazione con il SOLMEMEX, non è ancora noto se quello riscontrato sia il pacchetto di risposta
