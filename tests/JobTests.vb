@@ -15,6 +15,11 @@ Public Class JobTests
 
     Private Const MSG_NO_TURNSTILE As String = "Nessun tornello rilevato. Cambiare la porta e riprovare."
 
+    'The ten parameter commands, in the order that Main sends them.
+    Private Shared ReadOnly Setters As Commands() = {Commands.CMD_SET_T_ATTESA, Commands.CMD_ABILITA_CAP_MAX, Commands.CMD_SET_CAP_MAX, Commands.CMD_SENSO_INC_DEC_CAP_MAX,
+                                                     Commands.CMD_ABILITA_ANTISCAV, Commands.CMD_SET_IN_GETT, Commands.CMD_ABILITA_SILENZIOSO, Commands.CMD_ABILITA_RIPR_STATO,
+                                                     Commands.CMD_SET_BASETEMP, Commands.CMD_SET_T_CICALINA}
+
     Private ReadOnly program As ProgramFixture
 
     Public Sub New(program As ProgramFixture)
@@ -39,6 +44,17 @@ Public Class JobTests
 
     Private Sub Click(item As Func(Of Main, ToolStripItem))
         program.WhenIdle(Sub(m) item(m).PerformClick())
+    End Sub
+
+    ''' <summary>Opens a dialog through its menu item, as the operator does, and acts on it on the program's thread.</summary>
+    Private Function InDialog(Of TDialog As Form, TResult)(menuItem As Func(Of Main, ToolStripItem), action As Func(Of TDialog, TResult)) As TResult
+        Click(menuItem)
+        program.WaitUntil(Function(m) Application.OpenForms.OfType(Of TDialog)().Any())
+        Return program.OnUi(Function(m) action(Application.OpenForms.OfType(Of TDialog)().First()))
+    End Function
+
+    Private Sub WaitDialogClosed()
+        program.WaitUntil(Function(m) Application.OpenForms.Count = 1 AndAlso m.timerCheckPortsConnected.Enabled)
     End Sub
 
     Private Function DataOf(packet As SolmemexPacket, count As Integer) As Byte()
@@ -120,10 +136,7 @@ Public Class JobTests
     <Fact>
     Public Sub At_start_the_differing_parameters_are_offered_and_all_ten_programmed()
         Assert.Equal({"Attenzione", "Informazione"}, program.StartupMessageBoxes)
-        Dim setters As Commands() = {Commands.CMD_SET_T_ATTESA, Commands.CMD_ABILITA_CAP_MAX, Commands.CMD_SET_CAP_MAX, Commands.CMD_SENSO_INC_DEC_CAP_MAX,
-                                     Commands.CMD_ABILITA_ANTISCAV, Commands.CMD_SET_IN_GETT, Commands.CMD_ABILITA_SILENZIOSO, Commands.CMD_ABILITA_RIPR_STATO,
-                                     Commands.CMD_SET_BASETEMP, Commands.CMD_SET_T_CICALINA}
-        For Each setter As Commands In setters
+        For Each setter As Commands In Setters
             Assert.Single(program.StartupTurnstile.Received(setter))
         Next
         Assert.Equal(program.StartSettings.TempoAttesaSecondi, program.StartupTurnstile.Received(Commands.CMD_SET_T_ATTESA)(0).Data(0))
@@ -229,20 +242,16 @@ Public Class JobTests
         Dim boxes As Integer = program.MessageBoxCount
 
         'The new stand-in has its factory values: only the changed parameters differ from the database's.
-        Click(Function(m) m.ToolStripProgrammazione)
-        program.WaitUntil(Function(m) Application.OpenForms.OfType(Of Settings)().Any())
-        program.OnUi(Function(m)
-                         Dim dialog As Settings = Application.OpenForms.OfType(Of Settings)().First()
-                         dialog.numTempoAttesa.Value = 7
-                         dialog.numCicalina.Value = 2
-                         dialog.cboDirezioneIngresso.SelectedIndex = MyTurnstile.Direction.Antiorario
-                         dialog.btnOk.PerformClick()
-                         Return True
-                     End Function)
-        program.WaitUntil(Function(m) Not Application.OpenForms.OfType(Of Settings)().Any() AndAlso m.timerCheckPortsConnected.Enabled)
+        InDialog(Function(m) m.ToolStripProgrammazione, Function(dialog As Settings)
+                                                             dialog.numTempoAttesa.Value = 7
+                                                             dialog.numCicalina.Value = 2
+                                                             dialog.cboDirezioneIngresso.SelectedIndex = MyTurnstile.Direction.Antiorario
+                                                             dialog.btnOk.PerformClick()
+                                                             Return True
+                                                         End Function)
+        WaitDialogClosed()
 
-        Dim setterCodes As Byte() = {&H30, &H31, &H32, &H33, &H34, &H35, &H36, &H37, &H38, &H40}
-        Dim sent As List(Of SolmemexPacket) = setterCodes.SelectMany(Function(c) turnstile.Received(CType(c, Commands), mark)).ToList()
+        Dim sent As List(Of SolmemexPacket) = Setters.SelectMany(Function(c) turnstile.Received(c, mark)).ToList()
         Assert.Equal({CByte(Commands.CMD_SET_T_ATTESA), CByte(Commands.CMD_SET_T_CICALINA)}, sent.Select(Function(p) p.Command).ToArray())
         Assert.Equal({CByte(7), CByte(2)}, sent.Select(Function(p) p.Data(0)).ToArray())
         Assert.Equal({"Informazione"}, program.MessageBoxesSince(boxes))
@@ -254,15 +263,12 @@ Public Class JobTests
         Assert.Equal(MyTurnstile.Direction.Antiorario, saved.DirezioneIngressoUscita)
 
         mark = turnstile.LineCount
-        Click(Function(m) m.ToolStripProgrammazione)
-        program.WaitUntil(Function(m) Application.OpenForms.OfType(Of Settings)().Any())
-        program.OnUi(Function(m)
-                         Dim dialog As Settings = Application.OpenForms.OfType(Of Settings)().First()
-                         dialog.numTempoAttesa.Value = 9
-                         dialog.btnAnnulla.PerformClick()
-                         Return True
-                     End Function)
-        program.WaitUntil(Function(m) Not Application.OpenForms.OfType(Of Settings)().Any() AndAlso m.timerCheckPortsConnected.Enabled)
+        InDialog(Function(m) m.ToolStripProgrammazione, Function(dialog As Settings)
+                                                             dialog.numTempoAttesa.Value = 9
+                                                             dialog.btnAnnulla.PerformClick()
+                                                             Return True
+                                                         End Function)
+        WaitDialogClosed()
         Assert.Equal(7, program.OnUi(Function(m) m.appSettings.TempoAttesaSecondi))
         Assert.Equal(7, program.OnUi(Function(m) New MyDatabase().getSettings().TempoAttesaSecondi))
         Assert.Empty(turnstile.Received(Commands.CMD_GET_PARAM, mark))
@@ -273,24 +279,15 @@ Public Class JobTests
     Public Sub Info_applicazione_shows_firmware_program_and_shortcuts_and_Esc_closes_it()
         Dim turnstile As StandIn = ConnectedTurnstile()
 
-        Click(Function(m) m.ToolStripAbout)
-        program.WaitUntil(Function(m) Application.OpenForms.OfType(Of About)().Any())
-        Dim shown As String() = program.OnUi(Function(m)
-                                                 Dim about As About = Application.OpenForms.OfType(Of About)().First()
-                                                 Return {about.lblVersionFwValue.Text, about.lblSnFwValue.Text, about.lblVersionSwValue.Text, about.lblCompanyNameValue.Text,
-                                                         about.lblCopyrightValue.Text, about.lblSbloccoSingoloOrario.Text, about.lblFuoriServizio.Text}
-                                             End Function)
+        Dim shown As String() = InDialog(Function(m) m.ToolStripAbout,
+                                         Function(about As About) {about.lblVersionFwValue.Text, about.lblSnFwValue.Text, about.lblVersionSwValue.Text, about.lblCompanyNameValue.Text,
+                                                                   about.lblCopyrightValue.Text, about.lblSbloccoSingoloOrario.Text, about.lblFuoriServizio.Text})
         Assert.Equal({"01.10.05", "300", "01.00.00", "Sviluppatori di Tornello", "Copyright © 2026 Sviluppatori di Tornello", "Ctrl+Freccia Destra", "Ctrl+Alt+Spazio"}, shown)
         PressEscOnAbout()
 
         'A turnstile that does not answer leaves the firmware unknown.
         turnstile.Stop()
-        Click(Function(m) m.ToolStripAbout)
-        program.WaitUntil(Function(m) Application.OpenForms.OfType(Of About)().Any())
-        Assert.Equal({"Non rilevata", "Non rilevato"}, program.OnUi(Function(m)
-                                                                         Dim about As About = Application.OpenForms.OfType(Of About)().First()
-                                                                         Return {about.lblVersionFwValue.Text, about.lblSnFwValue.Text}
-                                                                     End Function))
+        Assert.Equal({"Non rilevata", "Non rilevato"}, InDialog(Function(m) m.ToolStripAbout, Function(about As About) {about.lblVersionFwValue.Text, about.lblSnFwValue.Text}))
         PressEscOnAbout()
     End Sub
 
@@ -300,7 +297,7 @@ Public Class JobTests
                          GetType(Control).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(about, {New KeyEventArgs(Keys.Escape)})
                          Return True
                      End Function)
-        program.WaitUntil(Function(m) Not Application.OpenForms.OfType(Of About)().Any())
+        WaitDialogClosed()
     End Sub
 
 End Class

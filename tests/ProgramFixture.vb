@@ -120,10 +120,6 @@ Public Class ProgramFixture
                   End Function)
     End Sub
 
-    Public Function OpenForm(Of T As Form)() As T
-        Return OnUi(Function(m) Application.OpenForms.OfType(Of T)().FirstOrDefault())
-    End Function
-
     ''' <summary>Stops every running stand-in and binds the port names to new ones.</summary>
     Public Function UseTurnstiles(ParamArray portNames As String()) As StandIn()
         Dim started As StandIn() = portNames.Select(Function(name) New StandIn(name)).ToArray()
