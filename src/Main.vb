@@ -529,7 +529,7 @@ Public Class Main
     ''' <param name="manageTimeout">Se vero indica che devo gestire il timeout, se falso indica che devo attendere il pacchetto senza limiti di time out.</param>
     ''' <param name="secondsToTimeout">Se <paramref name="manageTimeout"/> è VERO nel suo formato in secondi.</param>
     ''' <returns>True se ha atteso con successo pacchetto <paramref name="desiredStatuses"/> entro il tempo <paramref name="secondsToTimeout"/>.</returns>
-    Private Function _waitDesiredPcktStatuses(desiredStatuses As SolmemexPacket.Statuses(), Optional manageTimeout As Boolean = False, Optional secondsToTimeout As Byte = 2) As Boolean
+    Private Function _waitDesiredPcktStatuses(desiredStatuses As SolmemexPacket.Statuses(), Optional manageTimeout As Boolean = False, Optional secondsToTimeout As Integer = 2) As Boolean
         ' A Nothing or empty status array returns False at once, without waiting or sending
         ' anything.
         If desiredStatuses IsNot Nothing AndAlso Not (desiredStatuses.Count < 1) Then
@@ -774,14 +774,13 @@ Public Class Main
                         End With
                     End SyncLock
                     If _waitDesiredPcktStatuses({STS_CMD_RECEIVED}, True, 2) Then
-                        Dim toWaitSeconds As Byte
+                        Dim toWaitSeconds As Integer
                         With appSettings
                             ' This converts the alarm duration to whole seconds plus a 2 s margin.
                             ' For example, On=5, Off=5 and 3 repetitions give (5+5)*3 = 30, then
-                            ' 30/10 = 3, then 3+2 = 5 s. The product must stay within 0–255 or
-                            ' CByte throws OverflowException. The "/" is floating division, and
-                            ' CByte rounds the quotient.
-                            toWaitSeconds = CByte((CByte((.AvvisoSonoroDecSecOn + .AvvisoSonoroDecSecOff) * .AvvisoSonoroNumRipetizioni) / 10) + 2)
+                            ' 30/10 = 3, then 3+2 = 5 s. The product is worked out in Integer, as it
+                            ' can pass 255. The "/" is floating division, and CInt rounds the quotient.
+                            toWaitSeconds = CInt((CInt(.AvvisoSonoroDecSecOn) + .AvvisoSonoroDecSecOff) * .AvvisoSonoroNumRipetizioni / 10) + 2
                         End With
                         'Infine vedo il risultato del comando.
                         Call _waitDesiredPcktStatuses({STS_WRONG_PARAM, STS_OPERATION_SUCCEED}, True, toWaitSeconds)

@@ -204,6 +204,18 @@ Public Class JobTests
         Dim settings As Impostazioni = program.OnUi(Function(m) m.appSettings)
         Assert.Equal({settings.AvvisoSonoroDecSecOn, settings.AvvisoSonoroDecSecOff, settings.AvvisoSonoroNumRipetizioni},
                      DataOf(turnstile.Received(Commands.CMD_AVVISO_SONORO).Single(), 3))
+
+        'An alert of over 25.5 s (on plus off, times the repetitions, past 255 tenths) is waited for to its end.
+        Dim saved As Byte() = DataOf(turnstile.Received(Commands.CMD_AVVISO_SONORO).Single(), 3)
+        Dim mark As Integer = turnstile.LineCount
+        settings.AvvisoSonoroDecSecOn = 10 : settings.AvvisoSonoroDecSecOff = 16 : settings.AvvisoSonoroNumRipetizioni = 10
+        Try
+            Click(Function(m) m.ToolStripAvvisoSonoro)
+            program.WaitUntil(Function(m) turnstile.Packets("TX", Commands.CMD_AVVISO_SONORO, mark).Any(Function(p) p.Status = Statuses.STS_OPERATION_SUCCEED) AndAlso
+                                          m.timerCheckPortsConnected.Enabled, 40)
+        Finally
+            settings.AvvisoSonoroDecSecOn = saved(0) : settings.AvvisoSonoroDecSecOff = saved(1) : settings.AvvisoSonoroNumRipetizioni = saved(2)
+        End Try
     End Sub
 
     '---- Job 8 ----
