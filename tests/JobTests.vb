@@ -202,11 +202,10 @@ Public Class JobTests
                                       m.timerCheckPortsConnected.Enabled)
 
         Dim settings As Impostazioni = program.OnUi(Function(m) m.appSettings)
-        Assert.Equal({settings.AvvisoSonoroDecSecOn, settings.AvvisoSonoroDecSecOff, settings.AvvisoSonoroNumRipetizioni},
-                     DataOf(turnstile.Received(Commands.CMD_AVVISO_SONORO).Single(), 3))
+        Dim saved As Byte() = {settings.AvvisoSonoroDecSecOn, settings.AvvisoSonoroDecSecOff, settings.AvvisoSonoroNumRipetizioni}
+        Assert.Equal(saved, DataOf(turnstile.Received(Commands.CMD_AVVISO_SONORO).Single(), 3))
 
         'An alert of over 25.5 s (on plus off, times the repetitions, past 255 tenths) is waited for to its end.
-        Dim saved As Byte() = DataOf(turnstile.Received(Commands.CMD_AVVISO_SONORO).Single(), 3)
         Dim mark As Integer = turnstile.LineCount
         settings.AvvisoSonoroDecSecOn = 10 : settings.AvvisoSonoroDecSecOff = 16 : settings.AvvisoSonoroNumRipetizioni = 10
         Try
