@@ -84,7 +84,7 @@ Public Class Main
         ' here.
         If appSettings Is Nothing Then
             'Creo delle impostazioni di default ed avviso l'utente:
-            appSettings = New Impostazioni(5, False, 50, False, MyTurnstile.Direction.Orario, MyTurnstile.Direction.Orario, False, False, 10, 1, MyTurnstile.Direction.Orario, 2, 2, 4)
+            appSettings = New Impostazioni()
             MessageBox.Show("Errore caricamento impostazioni. Saranno caricati i valori di default.", "Errore", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
 
@@ -576,7 +576,7 @@ Public Class Main
                 If manageTimeout AndAlso isTimeout = True AndAlso putInfoOnLogSeriale = True Then
                     Dim desiredStatusName As String = String.Empty
                     For Each currentDesiredStatus As Statuses In desiredStatuses
-                        desiredStatusName &= ([Enum].GetName(GetType(SolmemexPacket.Statuses), currentDesiredStatus)).ToString & " "
+                        desiredStatusName &= [Enum].GetName(GetType(SolmemexPacket.Statuses), currentDesiredStatus) & " "
                     Next
                     SyncLock listBoxLogSeriale
                         listBoxLogSeriale.Items.Add("Timeout: nessuno dei seguenti stati ricevuti: [" & desiredStatusName.Trim & "]")
@@ -733,7 +733,7 @@ Public Class Main
                                 Dim firmwareVersionDataA As Byte = CByte((.Data(0) And &HFE) >> 1)
                                 Dim firmwareVersionDataB As Byte = CByte((.Data(1) And &HE0) >> 5)
                                 Dim firmwareVersionDataC As Byte = CByte((.Data(0) And &H1) << 3)
-                                firmwareVersionDataB = CByte(firmwareVersionDataC Or firmwareVersionDataB)
+                                firmwareVersionDataB = firmwareVersionDataC Or firmwareVersionDataB
                                 Dim firmwareVersionDataD As Byte = CByte(.Data(1) And &H1F)
                                 firmwareVersion = firmwareVersionDataA.ToString("D2") & "." & firmwareVersionDataB.ToString("D2") & "." & firmwareVersionDataD.ToString("D2")
 
@@ -1049,13 +1049,13 @@ Public Class Main
             lstReadBytesFromTurnstile.AddRange(mySP.ReadAllRxBytes())
         End If
         '---- Controllo contenuto buffer ----
-        Dim startPacketIndex As Integer = lstReadBytesFromTurnstile.IndexOf(CByte(&H7F))
+        Dim startPacketIndex As Integer = lstReadBytesFromTurnstile.IndexOf(PREAMBLE_VALUE)
         If startPacketIndex > -1 Then
             '---- C'è lo start packet! Elimino i byte che lo precedono ----
             If startPacketIndex > 0 Then
                 ' This removes the bytes before the start byte so &H7F ends up at index 0. For
                 ' example, a start byte at index 3 removes 3 bytes.
-                lstReadBytesFromTurnstile.RemoveRange(0, startPacketIndex - 1 + 1)
+                lstReadBytesFromTurnstile.RemoveRange(0, startPacketIndex)
             End If
             ' A packet is always 16 bytes starting with &H7F. Count > 15 means at least one full
             ' packet is buffered. Only one packet is extracted per tick; any further bytes wait

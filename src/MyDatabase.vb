@@ -194,7 +194,7 @@ Public Class MyDatabase
         Dim oleCmd As New OleDbCommand
         oleCmd.CommandText = "UPDATE Impostazioni SET Impostazioni.TempoAttesaSecondi=@newTempoAttesaSecondi,Impostazioni.AbilitaSilenzioso=@newAbilitaSilenzioso,Impostazioni.AbilitaRiprStato=@newAbilitaRiprStato,Impostazioni.AbilitaCapacitaMassima=@newAbilitaCapacitaMassima,Impostazioni.CapacitaMassima=@newCapacitaMassima,Impostazioni.AbilitaAntiscavalco=@newAbilitaAntiscavalco,Impostazioni.DirezioneAbilitazioneGettone=@newDirezioneAbilitazioneGettone,Impostazioni.DirezioneIncDecCapMax=@newDirezioneIncDecCapMax,Impostazioni.BaseDeiTempi=@newBaseDeiTempi,Impostazioni.CicalinaDecSec=@newCicalinaDecSec,Impostazioni.DirezioneIngressoUscita=@newDirezioneIngressoUscita,Impostazioni.AvvisoSonoroDecSecOn=@newAvvisoSonoroDecSecOn,Impostazioni.AvvisoSonoroDecSecOff=@newAvvisoSonoroDecSecOff,Impostazioni.AvvisoSonoroNumRipetizioni=@newAvvisoSonoroNumRipetizioni "
         oleCmd.Parameters.Clear()
-        oleCmd.Parameters.AddWithValue("@newTempoAttesaSecondi", CType(newSettings.TempoAttesaSecondi, Byte))
+        oleCmd.Parameters.AddWithValue("@newTempoAttesaSecondi", newSettings.TempoAttesaSecondi)
         oleCmd.Parameters.AddWithValue("@newAbilitaSilenzioso", newSettings.AbilitaSilenzioso)
         oleCmd.Parameters.AddWithValue("@newAbilitaRiprStato", newSettings.AbilitaRipristinoStato)
         oleCmd.Parameters.AddWithValue("@newAbilitaCapacitaMassima", newSettings.AbilitaCapacitaMassima)
