@@ -8,9 +8,9 @@ Public Class ProgramCollection
     Implements ICollectionFixture(Of ProgramFixture)
 End Class
 
-''' <summary>One test a job of shared/JOBS.md, run on the program as it starts, then the branches they rest on.</summary>
+''' <summary>What the operator does with Main, run on the program as it starts, then the branches it rests on.</summary>
 <Collection("Program")>
-Public Class JobTests
+Public Class MainTests
     Implements IDisposable
 
     Private Const MSG_NO_TURNSTILE As String = "Nessun tornello rilevato. Cambiare la porta e riprovare."
@@ -61,7 +61,7 @@ Public Class JobTests
         Return packet.Data.Take(count).ToArray()
     End Function
 
-    '---- Job 1 ----
+    '---- Start ----
     <Fact>
     Public Sub Start_opens_Main_with_its_title_and_the_settings_of_the_data_file()
         Assert.Equal("Tornello - 01.00.00", program.OnUi(Function(m) m.Text))
@@ -88,7 +88,7 @@ Public Class JobTests
         Assert.Equal({"Errore", "Errore"}, program.MessageBoxesSince(mark))
     End Sub
 
-    '---- Job 2 ----
+    '---- Finding the turnstile ----
     <Fact>
     Public Sub A_free_turnstile_is_found_and_its_going_away_noticed_at_the_next_check()
         Dim turnstile As StandIn = ConnectedTurnstile()
@@ -120,7 +120,7 @@ Public Class JobTests
         program.WaitUntil(Function(m) m.tsLblStatusTurnstile.Text = "Nessun collegamento rilevato." AndAlso Not m.tsDropBtnPort.Enabled AndAlso Not m.menuMain.Enabled)
     End Sub
 
-    '---- Job 3 ----
+    '---- Choosing a port ----
     <Fact>
     Public Sub Several_turnstiles_are_listed_and_the_port_chosen_by_hand_is_connected()
         Dim turnstiles As StandIn() = program.UseTurnstiles("COM3", "COM4")
@@ -132,7 +132,7 @@ Public Class JobTests
         program.WaitUntil(Function(m) m.tsDropBtnPort.Text = "COM4" AndAlso m.menuMain.Enabled)
     End Sub
 
-    '---- Job 4 ----
+    '---- Parameters compared at start ----
     <Fact>
     Public Sub At_start_the_differing_parameters_are_offered_and_all_ten_programmed()
         Assert.Equal({"Attenzione", "Informazione"}, program.StartupMessageBoxes)
@@ -143,7 +143,7 @@ Public Class JobTests
         Assert.Equal(program.StartSettings.CicalinaDecSec, program.StartupTurnstile.Received(Commands.CMD_SET_T_CICALINA)(0).Data(0))
     End Sub
 
-    '---- Job 5 ----
+    '---- Unblocking one direction ----
     <Fact>
     Public Sub A_direction_unblocked_once_lasts_one_passage_and_one_unblocked_permanently_stays()
         Dim turnstile As StandIn = ConnectedTurnstile()
@@ -178,7 +178,7 @@ Public Class JobTests
         program.WaitUntil(Function(m) m.lblInfoSbloccoDirezione.Text = "Nessuna informazione." AndAlso m.turnstileState.direzioneOrariaSbloccata)
     End Sub
 
-    '---- Job 6 ----
+    '---- Unblocking and blocking both ----
     <Fact>
     Public Sub Both_directions_are_unblocked_and_blocked_together()
         Dim turnstile As StandIn = ConnectedTurnstile()
@@ -192,7 +192,7 @@ Public Class JobTests
                                       m.ToolStripUnblockAll.Enabled AndAlso Not m.ToolStripBlockAll.Enabled)
     End Sub
 
-    '---- Job 7 ----
+    '---- Sound alert ----
     <Fact>
     Public Sub The_sound_alert_sends_the_times_and_repetitions_of_the_settings()
         Dim turnstile As StandIn = ConnectedTurnstile()
@@ -217,7 +217,7 @@ Public Class JobTests
         End Try
     End Sub
 
-    '---- Job 8 ----
+    '---- Out of service ----
     <Fact>
     Public Sub Out_of_service_is_switched_on_and_off()
         ConnectedTurnstile()
@@ -230,7 +230,7 @@ Public Class JobTests
         program.WaitUntil(Function(m) Not m.turnstileState.outOfService AndAlso m.panelOutOfService.BackColor = Color.Green AndAlso m.ToolStripUnblockAll.Enabled)
     End Sub
 
-    '---- Job 9 ----
+    '---- State panels and menu items ----
     <Fact>
     Public Sub The_state_panels_and_the_menu_items_follow_the_turnstile()
         Dim turnstile As StandIn = ConnectedTurnstile()
@@ -245,7 +245,7 @@ Public Class JobTests
         program.WaitUntil(Function(m) m.panelCapMaxRaggiunta.BackColor = Color.Red)
     End Sub
 
-    '---- Job 10 ----
+    '---- Programmazione ----
     <Fact>
     Public Sub Programmazione_saves_the_settings_programs_only_the_changed_parameters_and_cancel_changes_nothing()
         Dim turnstile As StandIn = ConnectedTurnstile()
@@ -285,7 +285,7 @@ Public Class JobTests
         Assert.Empty(turnstile.Received(Commands.CMD_GET_PARAM, mark))
     End Sub
 
-    '---- Job 11 ----
+    '---- Info applicazione ----
     <Fact>
     Public Sub Info_applicazione_shows_firmware_program_and_shortcuts_and_Esc_closes_it()
         Dim turnstile As StandIn = ConnectedTurnstile()
