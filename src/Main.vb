@@ -124,16 +124,7 @@ Public Class Main
                                             MessageBoxButtons.YesNo,
                                             MessageBoxIcon.Warning) = Windows.Forms.DialogResult.Yes Then
 
-                            .secTempoAttesa = appSettings.TempoAttesaSecondi
-                            .BaseDeiTempi = appSettings.BaseDeiTempi
-                            .CicalinaDecSec = appSettings.CicalinaDecSec
-                            .AbilitaCapacitaMassima = appSettings.AbilitaCapacitaMassima
-                            .CapacitaMassima = appSettings.CapacitaMassima
-                            .AbilitaAntiscavalco = appSettings.AbilitaAntiscavalco
-                            .DirezioneAbilitazioneGettone = appSettings.DirezioneAbilitazioneGettone
-                            .DirezioneIncDecCapMax = appSettings.DirezioneIncDecCapMax
-                            .AbilitaSilenzioso = appSettings.AbilitaSilenzioso
-                            .AbilitaRiprStato = appSettings.AbilitaRipristinoStato
+                            turnstileProgPram = MyTurnstile.TurnstileProgParam.FromSettings(appSettings)
 
                             Me.Cursor = Cursors.WaitCursor
 

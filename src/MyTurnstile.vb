@@ -88,6 +88,21 @@ Public Class MyTurnstile
         Public AbilitaRiprStato As Boolean
         Public BaseDeiTempi As Byte
         Public CicalinaDecSec As Byte
+
+        ''' <summary>The parameters to program into the turnstile, as the settings give them.</summary>
+        Public Shared Function FromSettings(settings As Impostazioni) As TurnstileProgParam
+            Return New TurnstileProgParam() With {
+                .secTempoAttesa = settings.TempoAttesaSecondi,
+                .BaseDeiTempi = settings.BaseDeiTempi,
+                .CicalinaDecSec = settings.CicalinaDecSec,
+                .AbilitaCapacitaMassima = settings.AbilitaCapacitaMassima,
+                .CapacitaMassima = settings.CapacitaMassima,
+                .AbilitaAntiscavalco = settings.AbilitaAntiscavalco,
+                .DirezioneAbilitazioneGettone = settings.DirezioneAbilitazioneGettone,
+                .DirezioneIncDecCapMax = settings.DirezioneIncDecCapMax,
+                .AbilitaSilenzioso = settings.AbilitaSilenzioso,
+                .AbilitaRiprStato = settings.AbilitaRipristinoStato}
+        End Function
     End Class
 
     '****************************************************

@@ -60,19 +60,7 @@ Public Class Settings
             Me.Cursor = Cursors.WaitCursor
 
             Dim oldProgParam As New MyTurnstile.TurnstileProgParam()
-            Dim newProgParam As New MyTurnstile.TurnstileProgParam()
-            With newProgParam
-                .secTempoAttesa = newSettings.TempoAttesaSecondi
-                .BaseDeiTempi = newSettings.BaseDeiTempi
-                .CicalinaDecSec = newSettings.CicalinaDecSec
-                .AbilitaCapacitaMassima = newSettings.AbilitaCapacitaMassima
-                .CapacitaMassima = newSettings.CapacitaMassima
-                .AbilitaAntiscavalco = newSettings.AbilitaAntiscavalco
-                .DirezioneAbilitazioneGettone = newSettings.DirezioneAbilitazioneGettone
-                .DirezioneIncDecCapMax = newSettings.DirezioneIncDecCapMax
-                .AbilitaSilenzioso = newSettings.AbilitaSilenzioso
-                .AbilitaRiprStato = newSettings.AbilitaRipristinoStato
-            End With
+            Dim newProgParam As MyTurnstile.TurnstileProgParam = MyTurnstile.TurnstileProgParam.FromSettings(newSettings)
 
             If Main.GetProgParam(oldProgParam) AndAlso
                Main.SetChangedProgParam(newProgParam, CUShort(numPersonePresenti.Value), oldProgParam, Main.turnstileState.numPersonePresenti) Then
